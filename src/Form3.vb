@@ -1232,6 +1232,7 @@ Public Class Form3
         Dim hostInfo As IPHostEntry = Dns.GetHostByName(hostName)
         For Each addr As IPAddress In hostInfo.AddressList
             Label11.Text = addr.ToString
+            IPAddress = addr.ToString
         Next
     End Sub
 

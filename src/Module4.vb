@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Text
-Imports System.String
 
 Module Module4
     Public call_grid_call As String
