@@ -35,17 +35,17 @@ Module get_from_JTAlert_QRZcom
                 Dim ary As String() = str_cr.Split(ssSep, StringSplitOptions.None)
 
                 ' Putting "<" back in front makes a field name match only at its start. ary(1) is
-                ' the text up to the next "<", including any trailing spaces.
+                ' the text up to the next "<"; the space before the next field is trimmed off.
                 If InStr("<" & buf, "<CALL:") > 0 Then
-                    call_from_JTAlert = ary(1)
+                    call_from_JTAlert = Trim(ary(1))
                 ElseIf InStr("<" & buf, "<QTH") > 0 Then
-                    qth_from_JTAlert = ary(1)
+                    qth_from_JTAlert = Trim(ary(1))
                 ElseIf InStr("<" & buf, "<NAME:") > 0 Then
-                    name_from_JTAlert = ary(1)
+                    name_from_JTAlert = Trim(ary(1))
                 End If
             Next
 
-            ' Only call_thw is trimmed before the comparison.
+            ' Both calls are trimmed before the comparison.
             If Trim(call_thw) = call_from_JTAlert Then
                 OK_from_JTAlert = "OK"
             Else
