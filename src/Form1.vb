@@ -1,6 +1,9 @@
+Imports System.Web
+
 ''' <summary>
 ''' Main window: reads the settings at load and shows them in the title and the two labels, then
-''' watches the JTDX and WSJT-X logs and sends each new QSO to Hamlog.
+''' takes each new QSO from the JTDX and WSJT-X logs, JTDX's TCP link and WSJT-X's N1MM Logger+
+''' broadcasts, sends it to Hamlog and uploads it to eQSL.cc.
 ''' </summary>
 Public Class Form1
 
@@ -43,6 +46,16 @@ Public Class Form1
         End If
 
         check_jtdx_wsjtx_sub()
+
+        If transfer_to_external_log = "Yes" Then
+            tcp_listen_sub()
+        End If
+
+        If wsjtx_use_udp_n1mm_to_log = "Yes" Then
+            Dim udp_thread As New System.Threading.Thread(AddressOf udp_n1mm_sub)
+            udp_thread.IsBackground = True
+            udp_thread.Start()
+        End If
 
         Timer1.Start()
     End Sub
@@ -109,7 +122,124 @@ Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         jtdx_last_adif_rec = read_new_qso_sub(jtdx_log_adif, jtdx_last_adif_rec, "JTDX")
         wsjtx_last_adif_rec = read_new_qso_sub(wsjtx_log_adif, wsjtx_last_adif_rec, "WSJT-X")
+
+        ' JTDX から TCP で受けた QSO
+        If InStr(1, msg, "<call:", CompareMethod.Text) > 0 Then
+            tmp9 = msg
+            msg = ""
+            send_qso_sub(tmp9, "JTDX")
+        End If
+
+        ' WSJT-X から N1MM Logger+ Broadcasts で受けた QSO
+        If wsjtx_use_udp_n1mm_to_log_str <> wsjtx_use_udp_n1mm_to_log_str_mae Then
+            wsjtx_use_udp_n1mm_to_log_str_mae = wsjtx_use_udp_n1mm_to_log_str
+            If InStr(wsjtx_use_udp_n1mm_to_log_str_mae, "<contactinfo") > 0 Then
+                send_qso_sub(n1mm_to_adif(wsjtx_use_udp_n1mm_to_log_str_mae), "WSJT-X")
+            End If
+        End If
     End Sub
+
+    ' JTDX の TCP サーバーとして IPAddress の JTDX.ini の TCPServerPort= ( 無ければ 52001 ) で待ち受ける
+    Private Sub tcp_listen_sub()
+        Dim port As Integer = 52001
+
+        fileName4 = LocalApplicationData_path & "\JTDX\JTDX.ini"
+        If System.IO.File.Exists(fileName4) Then
+            Dim reader3 = New System.IO.StreamReader(fileName4, System.Text.Encoding.Default)
+            While reader3.Peek() <> -1
+                tmp = reader3.ReadLine()
+                If InStr(tmp, "TCPServerPort=") > 0 Then
+                    port = Val(Replace(tmp, "TCPServerPort=", ""))
+                End If
+            End While
+            reader3.Close()
+        End If
+
+        myListener = New System.Net.Sockets.TcpListener(System.Net.IPAddress.Parse(IPAddress), port)
+        myListener.Start()
+        myListener_open_falg = 1
+
+        Dim accept_thread As New System.Threading.Thread(AddressOf tcp_accept_sub)
+        accept_thread.IsBackground = True
+        accept_thread.Start()
+    End Sub
+
+    ' 接続して来たクライアントを空いている myClient に入れ、ReadWrite を別スレッドで動かす
+    Private Sub tcp_accept_sub()
+        Try
+            While True
+                Dim client As System.Net.Sockets.TcpClient = myListener.AcceptTcpClient()
+
+                For i = 0 To myClient.GetLength(0) - 1
+                    If myClient(i) Is Nothing OrElse myClient(i).objStm.CanRead = False Then
+                        myClient(i) = New ClientTcpIp
+                        myClient(i).intNo = i
+                        myClient(i).objSck = client
+                        myClient(i).objStm = client.GetStream()
+
+                        Dim client_thread As New System.Threading.Thread(AddressOf myClient(i).ReadWrite)
+                        client_thread.IsBackground = True
+                        client_thread.Start()
+                        Exit For
+                    End If
+                Next
+            End While
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ' WSJT-X の N1MM Logger+ Broadcasts を 127.0.0.1 : 2333 で受ける
+    Private Sub udp_n1mm_sub()
+        Try
+            Dim udp As New System.Net.Sockets.UdpClient(New System.Net.IPEndPoint(System.Net.IPAddress.Loopback, 2333))
+            Dim remote As System.Net.IPEndPoint = Nothing
+            While True
+                wsjtx_use_udp_n1mm_to_log_str = System.Text.Encoding.UTF8.GetString(udp.Receive(remote))
+            End While
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ' N1MM Logger+ の contactinfo を ADIF の 1 QSO にする ( txfreq は 10 Hz 単位 )
+    Public Function n1mm_to_adif(ByVal xml As String) As String
+        Dim doc As New System.Xml.XmlDocument
+        doc.LoadXml(xml)
+
+        Dim timestamp As String = n1mm_item(doc, "timestamp")
+        Dim mhz As Double = Val(n1mm_item(doc, "txfreq")) / 100000
+
+        Return adif_field("call", n1mm_item(doc, "call")) & adif_field("gridsquare", n1mm_item(doc, "gridsquare")) &
+            adif_field("mode", n1mm_item(doc, "mode")) & adif_field("rst_sent", n1mm_item(doc, "snt")) &
+            adif_field("rst_rcvd", n1mm_item(doc, "rcv")) & adif_field("qso_date", Replace(Mid(timestamp, 1, 10), "-", "")) &
+            adif_field("time_on", Replace(Mid(timestamp, 12, 8), ":", "")) & adif_field("band", band_of(mhz)) &
+            adif_field("freq", mhz.ToString) & adif_field("tx_pwr", n1mm_item(doc, "power")) &
+            adif_field("name", n1mm_item(doc, "name")) & adif_field("comment", n1mm_item(doc, "comment")) & "<eor>"
+    End Function
+
+    Private Function n1mm_item(ByVal doc As System.Xml.XmlDocument, ByVal item As String) As String
+        Dim node As System.Xml.XmlNode = doc.SelectSingleNode("/contactinfo/" & item)
+        If node Is Nothing Then
+            Return ""
+        End If
+        Return node.InnerText
+    End Function
+
+    ' MHz => ADIF の band
+    Private Function band_of(ByVal mhz As Double) As String
+        Dim edges() As Double = {1.8, 3.5, 5, 7, 10, 14, 18, 21, 24, 28, 50, 144, 430}
+        Dim bands() As String = {"160m", "80m", "60m", "40m", "30m", "20m", "17m", "15m", "12m", "10m", "6m", "2m", "70cm"}
+        band_of = ""
+        For i = 0 To edges.Length - 1
+            If mhz >= edges(i) Then
+                band_of = bands(i)
+            End If
+        Next
+    End Function
+
+    ' ADIF の項目  "call" , "JA1ABC" => "<call:6>JA1ABC "
+    Private Function adif_field(ByVal item As String, ByVal value As String) As String
+        Return "<" & item & ":" & Len(value) & ">" & value & " "
+    End Function
 
     ' log に増えた行のうち call のある行を 1 QSO として転送し、log の行数を返す
     Public Function read_new_qso_sub(ByVal log_path As String, ByVal last_rec As Integer, ByVal type As String) As Integer
@@ -293,6 +423,38 @@ Public Class Form1
         End If
 
         tmp = fStrCut(call_thw, 12) & ymd_thw & " " & hhmm_thw & "  ==> " & tmp_thw & "    Beam : " & get_beem & "  " & get_continent
+        show_form8_sub()
+
+        If auto_sent_to_eqsl = "Yes" Then
+            eqsl_upload_sub(adif)
+        End If
+    End Sub
+
+    ' eQSL.cc へ 1 QSO を書き込み、答えの Result: 又は Error: の行を Form8 に表示する
+    Private Sub eqsl_upload_sub(ByVal adif As String)
+        eQSL_str_1 = adif_field("CALL", call_thw)
+        eQSL_str_2 = adif_field("QSO_DATE", adif_item(adif, "qso_date"))
+        eQSL_str_3 = adif_field("TIME_ON", adif_item(adif, "time_on"))
+        eQSL_str_4 = adif_field("BAND", adif_item(adif, "band"))
+        eQSL_str_5 = adif_field("MODE", mode_thw)
+        eQSL_str_6 = adif_field("RST_SENT", sent_thw)
+        eQSL_str_7 = adif_field("APP_EQSL_QTH_NICKNAME", qth_nickname)
+        eQSL_url_Enc = HttpUtility.UrlEncode(eQSL_str_1 & eQSL_str_2 & eQSL_str_3 & eQSL_str_4 & eQSL_str_5 & eQSL_str_6 & eQSL_str_7 & "<EOR>")
+
+        tmp = "eQSL.cc : "
+        Try
+            Dim wc As New System.Net.WebClient
+            buf = wc.DownloadString(eQSL_url & "?ADIFData=" & eQSL_url_Enc & "&EQSL_USER=" & HttpUtility.UrlEncode(login_id) & "&EQSL_PSWD=" & HttpUtility.UrlEncode(login_password))
+
+            For Each line As String In Split(buf, vbLf)
+                If InStr(line, "Result:") > 0 Or InStr(line, "Error:") > 0 Then
+                    tmp = tmp & Trim(line)
+                End If
+            Next
+        Catch ex As Exception
+            tmp = tmp & ex.Message
+        End Try
+
         show_form8_sub()
     End Sub
 

@@ -6,6 +6,9 @@ Imports System.IO
 ''' </summary>
 Module Module2
 
+    ' eQSL.cc の書き込み先
+    Public eQSL_url As String = "https://www.eQSL.cc/qslcard/importADIF.cfm"
+
     Public Sub ini_read()
         fileName1 = strPath & "JT65toThw.ini"
         Dim reader1 As New StreamReader(fileName1, System.Text.Encoding.Default)
@@ -42,6 +45,7 @@ Module Module2
                     Case "auto_backup_falg" : auto_backup_falg = buf1
                     Case "jtdx_auto_backup_path" : jtdx_auto_backup_path = buf1
                     Case "wsjtx_auto_backup_path" : wsjtx_auto_backup_path = buf1
+                    Case "eQSL_url" : eQSL_url = buf1
                 End Select
             End If
         End While
@@ -77,6 +81,7 @@ Module Module2
         PrintLine(fileNo1, "auto_backup_falg=" & auto_backup_falg)
         PrintLine(fileNo1, "jtdx_auto_backup_path=" & jtdx_auto_backup_path)
         PrintLine(fileNo1, "wsjtx_auto_backup_path=" & wsjtx_auto_backup_path)
+        PrintLine(fileNo1, "eQSL_url=" & eQSL_url)
         FileClose(fileNo1)
     End Sub
 

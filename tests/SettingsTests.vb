@@ -3,18 +3,17 @@ Public Class SettingsTests
     <Fact>
     Public Sub Ini_round_trip_keeps_every_setting_with_commas_and_Japanese()
         Dim d = NewDir()
-        Dim m = GetType(Module1)
         For Each n In names
-            m.GetField(n).SetValue(Nothing, n & ",東京=1")
+            Setting(n).SetValue(Nothing, n & ",東京=1")
         Next
         ini_write()
         Assert.Contains("rmks1_koumoku_jun=rmks1_koumoku_jun,東京=1", File.ReadAllLines(Path.Combine(d, "JT65toThw.ini")))
         For Each n In names
-            m.GetField(n).SetValue(Nothing, "")
+            Setting(n).SetValue(Nothing, "")
         Next
         ini_read()
         For Each n In names
-            Assert.Equal(n & ",東京=1", m.GetField(n).GetValue(Nothing))
+            Assert.Equal(n & ",東京=1", Setting(n).GetValue(Nothing))
         Next
         Assert.Equal(ver, get_ver)
     End Sub
