@@ -52,9 +52,7 @@ Public Class Form1
         End If
 
         If wsjtx_use_udp_n1mm_to_log = "Yes" Then
-            Dim udp_thread As New System.Threading.Thread(AddressOf udp_n1mm_sub)
-            udp_thread.IsBackground = True
-            udp_thread.Start()
+            start_background_sub(AddressOf udp_n1mm_sub)
         End If
 
         Timer1.Start()
@@ -159,9 +157,14 @@ Public Class Form1
         myListener.Start()
         myListener_open_falg = 1
 
-        Dim accept_thread As New System.Threading.Thread(AddressOf tcp_accept_sub)
-        accept_thread.IsBackground = True
-        accept_thread.Start()
+        start_background_sub(AddressOf tcp_accept_sub)
+    End Sub
+
+    ' 別スレッドで動かす ( プログラムの終了で止まる )
+    Private Sub start_background_sub(ByVal job As System.Threading.ThreadStart)
+        Dim job_thread As New System.Threading.Thread(job)
+        job_thread.IsBackground = True
+        job_thread.Start()
     End Sub
 
     ' 接続して来たクライアントを空いている myClient に入れ、ReadWrite を別スレッドで動かす
@@ -177,9 +180,7 @@ Public Class Form1
                         myClient(i).objSck = client
                         myClient(i).objStm = client.GetStream()
 
-                        Dim client_thread As New System.Threading.Thread(AddressOf myClient(i).ReadWrite)
-                        client_thread.IsBackground = True
-                        client_thread.Start()
+                        start_background_sub(AddressOf myClient(i).ReadWrite)
                         Exit For
                     End If
                 Next
@@ -433,8 +434,8 @@ Public Class Form1
     ' eQSL.cc へ 1 QSO を書き込み、答えの Result: 又は Error: の行を Form8 に表示する
     Private Sub eqsl_upload_sub(ByVal adif As String)
         eQSL_str_1 = adif_field("CALL", call_thw)
-        eQSL_str_2 = adif_field("QSO_DATE", adif_item(adif, "qso_date"))
-        eQSL_str_3 = adif_field("TIME_ON", adif_item(adif, "time_on"))
+        eQSL_str_2 = adif_field("QSO_DATE", ymd_adi)
+        eQSL_str_3 = adif_field("TIME_ON", hhmm_adi)
         eQSL_str_4 = adif_field("BAND", adif_item(adif, "band"))
         eQSL_str_5 = adif_field("MODE", mode_thw)
         eQSL_str_6 = adif_field("RST_SENT", sent_thw)
