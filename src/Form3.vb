@@ -580,12 +580,15 @@ Public Class Form3
 
         If System.IO.File.Exists(wsjtx_log_adif) Then
             fp1 = 1
+            log_type_wsjtx = "WSJT-X"
         End If
 
         If System.IO.File.Exists(jtdx_log_adif) Then
             fp2 = 1
+            log_type_jtdx = "JTDX"
         End If
 
+        buf = ""
 
         If fp1 + fp2 = 2 Then
             buf = "Use : " & Trim(log_type_jtdx & " + " & log_type_wsjtx)
@@ -748,7 +751,10 @@ Public Class Form3
 
 
     Private Sub Form3_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Back_tcp_sub()
+        ' 設定画面を閉じるだけなら TCP リスナーは止めない ( 保存後の終了は Back_sub で止める )
+        If e.CloseReason <> CloseReason.UserClosing Then
+            Back_tcp_sub()
+        End If
 
         If back_flag = 0 Then
             Back_sub()
@@ -1477,7 +1483,7 @@ Public Class Form3
             qth_rmk_from_JTAlert = "Rmk1"
             RadioButton1.ForeColor = Color.Blue
         Else
-            RadioButton2.ForeColor = Color.Black
+            RadioButton1.ForeColor = Color.Black
         End If
     End Sub
 
@@ -1486,7 +1492,7 @@ Public Class Form3
             qth_rmk_from_JTAlert = "Rmk2"
             RadioButton2.ForeColor = Color.Blue
         Else
-            RadioButton1.ForeColor = Color.Black
+            RadioButton2.ForeColor = Color.Black
         End If
     End Sub
 

@@ -57,6 +57,14 @@ Public Class LinkTests
             Assert.Equal("1" & vbTab & "JA1ABC", lines(0))
             Assert.Equal("13" & vbTab & "JTDX", lines(12))
         End Using
+        ' Closing the settings window without saving leaves the link open.
+        Dim f3 As New Form3
+        f3.Show()
+        f3.Close()
+        Using client As New TcpClient("127.0.0.1", port)
+            client.GetStream().Write({60}, 0, 1)
+            Assert.Equal(60, client.GetStream().ReadByte())
+        End Using
         f.Hide()
         myListener.Stop()
     End Sub
