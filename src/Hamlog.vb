@@ -127,7 +127,7 @@ Module Hamlog
     ' ***************************************************************************************************
     '   Win32 リンクライブラリ
     ' ***************************************************************************************************
-    <DllImport("kernel32", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> Public Sub Sleep(ByVal milliseconds As Long)
+    <DllImport("kernel32", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> Public Sub Sleep(ByVal milliseconds As Integer)
     End Sub
     '**************************************************************************************************
     ' Win32 リンクライブラリ (user32)

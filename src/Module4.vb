@@ -98,8 +98,8 @@ Module Module4
     Public qrg_list_ary_freq_e(100) As String
 
     ''' <summary>
-    ''' Reads qrg_list.csv. Lines starting with ";" are skipped, and every other line must look like
-    ''' "qrg,start-end". The arrays hold at most 101 rows.
+    ''' Reads qrg_list.csv. Lines starting with ";" and blank lines are skipped, and every other line
+    ''' must look like "qrg,start-end". The arrays hold at most 101 rows.
     ''' </summary>
     Public Sub read_qrg_list_csv_sub()
         fileName4 = strPath & "qrg_list.csv"
@@ -107,9 +107,7 @@ Module Module4
         qrg_list_ary_fp = 0
         While cReader.Peek() <> -1
             tmp = cReader.ReadLine()
-            ' A blank line is not skipped, because Left("", 1) is not ";". It then fails at
-            ' words(1).
-            If Left(tmp, 1) <> ";" Then
+            If Left(tmp, 1) <> ";" And Trim(tmp) <> "" Then
                 Dim delimiter As String() = {","}
                 Dim str As String = tmp
                 Dim words As String() = str.Split(delimiter, System.StringSplitOptions.None)
@@ -145,7 +143,7 @@ Module Module4
         Next
     End Sub
     ''' <summary>
-    ''' Reads cty_dir.csv. Each data row needs at least five fields. Column 0 is read but not
+    ''' Reads cty_dir.csv, skipping blank lines. Each data row needs at least five fields. Column 0 is read but not
     ''' stored. The four lists grow in step, so one index refers to the same row in all of them.
     ''' </summary>
     Public Sub read_cty_dir_csv_sub()
@@ -155,6 +153,7 @@ Module Module4
         tmp = cReader.ReadLine()
         While cReader.Peek() <> -1
             tmp = cReader.ReadLine()
+            If Trim(tmp) = "" Then Continue While
             Dim delimiter As String() = {","}
             Dim str As String = tmp
             Dim words As String() = str.Split(delimiter, System.StringSplitOptions.None)
@@ -174,8 +173,8 @@ Module Module4
     End Sub
     ''' <summary>
     ''' Reads Call_grid.txt after skipping its header line. call_grid_ary_call and
-    ''' call_grid_ary_grid stay parallel by index. Fields are kept untrimmed, and a line without a
-    ''' comma throws IndexOutOfRangeException.
+    ''' call_grid_ary_grid stay parallel by index. Fields are kept untrimmed, blank lines are skipped,
+    ''' and a line without a comma throws IndexOutOfRangeException.
     ''' </summary>
     Public Sub read_Call_grid_txt_sub()
         fileName4 = strPath & "Call_grid.txt"
@@ -183,6 +182,7 @@ Module Module4
         tmp = cReader.ReadLine()
         While cReader.Peek() <> -1
             tmp = cReader.ReadLine()
+            If Trim(tmp) = "" Then Continue While
             Dim delimiter As String() = {","}
             Dim str As String = tmp
             Dim words As String() = str.Split(delimiter, System.StringSplitOptions.None)

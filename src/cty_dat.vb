@@ -176,6 +176,7 @@ Module cty_dat
 
             Do While sr11.Peek <> -1
                 tmp = sr11.ReadLine()
+                If Trim(tmp) = "" Then Continue Do
 
                 Dim mySplitString As String
                 Dim delimiterSring(0) As String
@@ -187,7 +188,7 @@ Module cty_dat
                 Dim strs = mySplitString.Split(delimiterSring, StringSplitOptions.None)
 
 
-                ' Each line needs at least 4 comma fields, or it throws and the rest of the file
+                ' Each non-blank line needs at least 4 comma fields, or it throws and the rest of the file
                 ' is skipped. The four lists stay index-aligned, so index2 reads one line's data
                 ' from all of them.
                 buf1 = Trim(strs(0))
@@ -241,17 +242,19 @@ Module cty_dat
         If iFind = 0 Then
 
             Try
-                ' "/MM" and "/AM" are removed before "/M"; in the other order "W1AW/MM" would
-                ' leave "W1AWM".
-                buf = Replace(buf, "/P", "")
-                buf = Replace(buf, "/QRP", "")
-                buf = Replace(buf, "/MM", "")
-                buf = Replace(buf, "/AM", "")
-                buf = Replace(buf, "/M", "")
+                ' Each suffix is removed only as a whole "/" part, so "JA1ABC/PJ4" keeps "PJ4"
+                ' and "W1AW/MM" does not leave "W1AWM"; the "/" added at the end is cut again.
+                buf = buf & "/"
+                buf = Replace(buf, "/P/", "/")
+                buf = Replace(buf, "/QRP/", "/")
+                buf = Replace(buf, "/MM/", "/")
+                buf = Replace(buf, "/AM/", "/")
+                buf = Replace(buf, "/M/", "/")
                 ' Removes "/0" to "/9" call-area suffixes, so "DL1ABC/5" becomes "DL1ABC".
                 For i = 0 To 9
-                    buf = Replace(buf, "/" + i.ToString, "")
+                    buf = Replace(buf, "/" + i.ToString + "/", "/")
                 Next
+                buf = Left(buf, Len(buf) - 1)
 
                 If InStr(buf, "/") > 0 Then
                     Dim mySplitString As String
@@ -345,8 +348,9 @@ Module cty_dat
 
         Try
             ' index1 is -1 when neither lookup matched, including an empty buf where the loop
-            ' never runs. get_code and get_qth then keep their previous values, so callers must
-            ' check get_code_flag.
+            ' never runs; get_code_flag is 0 then, and also when the entity is not in
+            ' ctydat2thwcode.mas. get_code and get_qth then keep their previous values, so callers
+            ' must check get_code_flag.
             If index1 >= 0 Then
                 get_code_flag = 1
 
@@ -379,11 +383,7 @@ Module cty_dat
                     entity_name = ary_entity_name_mas(index2)
                     get_qth = ary_entity_name_mas(index2)
                 Else
-                    If ary_entity_Unique_callsign_find_flag = 1 Then
-                        get_code = ary_thw_code_mas(index3)
-                        entity_name = ary_entity_name_mas(index3)
-                        get_qth = ary_entity_name_mas(index3)
-                    End If
+                    get_code_flag = 0
                 End If
             End If
         Catch ex As Exception

@@ -10,8 +10,8 @@ Module get_from_JTAlert_QRZcom
         fileName4 = LocalApplicationData_path + "\HamApps\" + QRZcom_ID + "\logs\lastqso.adi"
         If File.Exists(fileName4) Then
             Dim rR As StreamReader = New StreamReader(fileName4, System.Text.Encoding.Default)
-            ' Only the first line is parsed, so all fields must be on it.
-            tmp = rR.ReadLine
+            ' Only the first line is parsed, so all fields must be on it. An empty file gives "".
+            tmp = rR.ReadLine & ""
             rR.Close()
 
             Dim sSep As String()

@@ -51,6 +51,8 @@ Public Class TransferTests
 
     <Fact>
     Public Sub Freq_is_the_real_one_or_the_dial_QRG_or_none()
+        File.AppendAllText(strPath & "qrg_list.csv", vbLf)
+        read_qrg_list_csv_sub()
         send_freq_to_thw = "Yes"
         send_freq_type = "Real_frequency"
         f.adif_to_thw_sub(Rec("JA1ABC"))
@@ -75,6 +77,22 @@ Public Class TransferTests
         f.adif_to_thw_sub(Rec("W1AW", ""))
         Assert.Equal("K United States FN31", code_thw & " " & qth_thw & " " & gl_thw)
         f.adif_to_thw_sub(Rec("ZZ9ZZ"))
+        Assert.Equal("", code_thw)
+    End Sub
+
+    <Fact>
+    Public Sub A_suffix_prefix_is_kept_and_an_entity_missing_from_the_code_table_gives_no_code()
+        File.AppendAllText(strPath & "cty.dat", "Bonaire:  09:  11:  SA:  12.20:  68.25:  4.0:  PJ4:" & vbLf & "    PJ4;" & vbLf &
+            "Spratly Islands:  26:  50:  AS:  9.88:  -114.23:  -8.0:  1S:" & vbLf & "    1S,=9M0SEA;" & vbLf)
+        File.AppendAllText(strPath & "ctydat2thwcode.mas", "PJ4,PJ4,520,Bonaire" & vbLf & vbLf)
+        File.AppendAllText(strPath & "Call_grid.txt", vbLf)
+        read_cty_dat_sub()
+        read_Call_grid_txt_sub()
+        f.adif_to_thw_sub(Rec("JA1ABC/PJ4"))
+        Assert.Equal("PJ4 Bonaire", code_thw & " " & qth_thw)
+        f.adif_to_thw_sub(Rec("1S1A"))
+        Assert.Equal("", code_thw)
+        f.adif_to_thw_sub(Rec("9M0SEA"))
         Assert.Equal("", code_thw)
     End Sub
 
@@ -108,6 +126,9 @@ Public Class TransferTests
         Assert.Equal("Tokyo", rmks2_thw)
         f.adif_to_thw_sub(Rec("JA2ABC"))
         Assert.Equal("", name_thw)
+        File.WriteAllText(Path.Combine(d, "HamApps", "JA1ZZZ", "logs", "lastqso.adi"), "")
+        f.adif_to_thw_sub(Rec("JA1ABC"))
+        Assert.Equal("50", rmks1_thw)
     End Sub
 
     <Fact>
@@ -148,6 +169,8 @@ Public Class TransferTests
 
     <Fact>
     Public Sub Without_a_Hamlog_window_the_QSO_is_appended_to_Hamlog_hdb()
+        File.AppendAllText(strPath & "cty_dir.csv", vbLf)
+        read_cty_dir_csv_sub()
         hamlog_hdb_dir = Path.Combine(d, "Hamlog.hdb")
         File.WriteAllText(hamlog_hdb_dir, "A" & vbLf & "B" & vbLf)
         f.send_qso_sub(Rec("DL1ABC"), "WSJT-X")
